@@ -222,7 +222,7 @@ Module RegisterDevice
         Dim strChunk As String
         Dim strToken As String
 
-        Dim StartTime As String
+        Dim StartTime As Date
         Dim ElapHours, ElapMins, ElapSecs As Short
         Try
 

@@ -6,4 +6,6 @@ Public Enum TestMode
     StudyAll = 1 'Study -> All Question
     StudyCont = 2 'Study -> Continue
     Quiz = 3     'Quiz by SME
+    Exam = 4
+    LastTest = 5
 End Enum

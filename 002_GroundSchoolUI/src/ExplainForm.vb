@@ -17,6 +17,13 @@ Public Class ExplainForm
   Private prevTimedPercent As Integer
 #End Region
 
+  Public Sub New(ByVal explanation As String, ByVal figures As List(Of CommonData.Image))
+    InitializeComponent()
+    browExplain.DocumentText = explanation
+    Me.figures = figures
+    InitImage()
+  End Sub
+
 #Region "Properties"
   Private Property ResizePercent() As Integer
     Get

@@ -18,6 +18,12 @@ Public Class FigureForm
     Dim startedMove As Boolean
     Dim moveCount As Integer
 
+    Public Sub New(ByVal figures As List(Of Image))
+        InitializeComponent()
+        Me.figures = figures
+        InitImage()
+    End Sub
+
     Private Property ResizePercent() As Integer
         Get
             Return percent

@@ -33,7 +33,7 @@ Public Class PrepareTestForm
             Return Nothing
         Catch ex As Exception
             debugLog.Add2Log(debugLog.GenerateExceptionInfo(ex), "Exception")
-            MessageBox.Show("Error : " & GroundSchool.UI.CommonFunctions.UnknownExceptionMessage(ex))
+            MessageBox.Show("Error : " & GroundSchool.CommonFunctions.UnknownExceptionMessage(ex))
             Return Nothing
         End Try
 
@@ -64,7 +64,7 @@ Public Class PrepareTestForm
             Me.Close()
         Catch ex As Exception
             debugLog.Add2Log(debugLog.GenerateExceptionInfo(ex), "Exception")
-            MessageBox.Show("Error : " & GroundSchool.UI.CommonFunctions.UnknownExceptionMessage(ex))
+            MessageBox.Show("Error : " & GroundSchool.CommonFunctions.UnknownExceptionMessage(ex))
             Me.Close()
         End Try
 
@@ -99,16 +99,16 @@ Public Class PrepareTestForm
             If state = PrepareState.SelectOpt Then
                 Dim totalNumOfQ As Integer = GetTotalSelectedQuestions()
 
-                ' The size warning appears only in Trial mode, for 100 or more questions across
+                ' The size warning appears only to a registered copy, for 100 or more questions across
                 ' more than one chapter, unless message 1 has been suppressed.
-                If Config.SuppressedMessages(1) = False AndAlso LicenseManager.Registered = LicenseManager.RegisteredMode.Trial AndAlso totalNumOfQ >= 100 AndAlso StateManager.PrepareState.TestOpt.SelectChapters.Count > 1 Then
+                If Config.SuppressedMessages(1) = False AndAlso LicenseManager.Registered = LicenseManager.RegisteredMode.Registered AndAlso totalNumOfQ >= 100 AndAlso StateManager.PrepareState.TestOpt.SelectChapters.Count > 1 Then
                     state = PrepareState.QuestionNumberWarning
                     LoadControl()
                     Return
                 Else
-                    ' Any mode other than Trial goes to the unregistered warning before the test
+                    ' A copy that is not registered goes to the unregistered warning before the test
                     ' starts.
-                    If LicenseManager.Registered <> LicenseManager.RegisteredMode.Trial Then
+                    If LicenseManager.Registered <> LicenseManager.RegisteredMode.Registered Then
                         state = PrepareState.UnregWarn
                         LoadControl()
                         Return
@@ -127,7 +127,7 @@ Public Class PrepareTestForm
                 End If
 
             ElseIf state = PrepareState.QuestionNumberWarning Then
-                If LicenseManager.Registered <> LicenseManager.RegisteredMode.Trial Then
+                If LicenseManager.Registered <> LicenseManager.RegisteredMode.Registered Then
                     state = PrepareState.UnregWarn
                     LoadControl()
                     Return
@@ -149,7 +149,7 @@ Public Class PrepareTestForm
             Me.Close()
         Catch ex As Exception
             debugLog.Add2Log(debugLog.GenerateExceptionInfo(ex), "Exception")
-            MessageBox.Show("Error : " & GroundSchool.UI.CommonFunctions.UnknownExceptionMessage(ex))
+            MessageBox.Show("Error : " & GroundSchool.CommonFunctions.UnknownExceptionMessage(ex))
             Me.Close()
         End Try
     End Sub
@@ -166,7 +166,7 @@ Public Class PrepareTestForm
     Private Sub cmdBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles b3_left.Click, picLeft.Click
         ' Going back from the unregistered warning skips the question-number step whenever that
         ' step could not have been shown.
-        If state = PrepareState.UnregWarn AndAlso (Config.SuppressedMessages(1) OrElse LicenseManager.Registered <> LicenseManager.RegisteredMode.Trial) Then
+        If state = PrepareState.UnregWarn AndAlso (Config.SuppressedMessages(1) OrElse LicenseManager.Registered <> LicenseManager.RegisteredMode.Registered) Then
             state = PrepareState.SelectOpt
             LoadControl()
         Else

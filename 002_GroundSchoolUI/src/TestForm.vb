@@ -305,7 +305,7 @@ Public Class TestForm
             ' ratio 2 gives 546. The unanswered state uses 274, one unit lower.
             panDisabler.Top = Convert.ToInt32(CDbl(273) * StartupModule.screenResolutionRatio2qVga)
         Else
-            If StateManager.PrepareState.TestOpt.Mode = TestMode.Study Then
+            If StateManager.PrepareState.TestOpt.Mode = TestMode.StudyAll OrElse StateManager.PrepareState.TestOpt.Mode = TestMode.StudyCont Then
                 picTestMode.Image = imgListAnswerMode.Images(2)
             Else
                 picTestMode.Image = imgListAnswerMode.Images(3)
