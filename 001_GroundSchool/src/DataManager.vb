@@ -87,6 +87,10 @@ Public Class DataManager
                 AddList2List(allfigs, q.ExplainImgs)
             End If
 
+            If imgList Is Nothing Then
+                imgList = New List(Of Image)
+            End If
+
             Dim ms As MatchCollection = reImages.Matches(q.QuestionText)
             For Each m As Match In ms
 
@@ -117,10 +121,6 @@ Public Class DataManager
 
 
             Try
-                If imgList Is Nothing Then
-                    imgList = New List(Of Image)
-                End If
-
                 Dim img As Image
                 Dim imgid As Integer
                 Dim imgBin As Byte()

@@ -98,6 +98,7 @@ Public Class StateManager
         Dim tmpChapters As New List(Of String)
         Dim IsRegistered As Boolean = LicenseManager.Registered = LicenseManager.RegisteredMode.Registered
 
+        If Not StateManager.TestState.QuestionList Is Nothing Then StateManager.TestState.QuestionList.Clear()
         If StateManager.TestState.QuestionList Is Nothing Then
             StateManager.TestState.QuestionList = New List(Of Question)
         End If
@@ -144,7 +145,7 @@ Public Class StateManager
 
     End Sub
 
-    Private Shared Sub ShuffleAnswer(ByVal q As CommonData.Question, ByVal rand As Random)
+    Public Shared Sub ShuffleAnswer(ByVal q As CommonData.Question, ByVal rand As Random)
         Dim newIndex As Integer
         Dim tmpValue As Answer
 

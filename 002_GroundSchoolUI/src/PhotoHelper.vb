@@ -128,7 +128,7 @@ Public Class PhotoHelper
                     OpenNETCF.WindowsCE.MemoryManagement.SystemProgramMemory = OpenNETCF.WindowsCE.MemoryManagement.SystemProgramMemory + 1000
                 End If
                 debugLog.Add2Log("Loading " & filename, "Figure")
-                ret = New Bitmap(filename)
+                ret = New Bitmap(filename.Replace("\", IO.Path.DirectorySeparatorChar))
             Catch ex As Exception
                 numOfTries -= 1
                 debugLog.Add2Log("Load failed, tries left:" & numOfTries.ToString, "Figure")

@@ -94,6 +94,7 @@ Public Class TestForm
                 Catch ex As Exception
                     MessageBox.Show("Error : " & ex.Message)
                 End Try
+                If StateManager.PrepareState.TestOpt.IsShuffle Then StateManager.ShuffleAnswer(curQuestion, New Random)
             End If
             If StateManager.PrepareState.TestOpt.Mode = TestMode.Learning Then
                 ShowTest4Learning()

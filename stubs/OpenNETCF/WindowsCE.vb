@@ -7,14 +7,14 @@ Namespace OpenNETCF.WindowsCE
         Private Shared _programMemory As Integer = 0
 
         ''' <summary>Bytes of physical memory available, from /proc/meminfo (MemAvailable).</summary>
-        Public Shared ReadOnly Property AvailablePhysicalMemory() As Integer
+        Public Shared ReadOnly Property AvailablePhysicalMemory() As Long
             Get
                 Return ReadMemInfo("MemAvailable:")
             End Get
         End Property
 
         ''' <summary>Bytes of virtual memory available: free physical memory and free swap.</summary>
-        Public Shared ReadOnly Property AvailableVirtualMemory() As Integer
+        Public Shared ReadOnly Property AvailableVirtualMemory() As Long
             Get
                 Return ReadMemInfo("MemAvailable:") + ReadMemInfo("SwapFree:")
             End Get
@@ -30,17 +30,11 @@ Namespace OpenNETCF.WindowsCE
             End Set
         End Property
 
-        Private Shared Function ReadMemInfo(ByVal key As String) As Integer
-            Try
-                For Each line As String In File.ReadAllLines("/proc/meminfo")
-                    If line.StartsWith(key) Then
-                        Dim kb As Long = Long.Parse(line.Substring(key.Length).Trim().Split(" "c)(0))
-                        Return CInt(Math.Min(kb * 1024, Integer.MaxValue))
-                    End If
-                Next
-            Catch ex As IOException
-            End Try
-            Return CInt(Math.Min(GC.GetTotalMemory(False), Integer.MaxValue))
+        Private Shared Function ReadMemInfo(ByVal key As String) As Long
+            For Each line As String In File.ReadAllLines("/proc/meminfo")
+                If line.StartsWith(key) Then Return Long.Parse(line.Substring(key.Length).Trim().Split(" "c)(0)) * 1024
+            Next
+            Return 0
         End Function
     End Class
 End Namespace

@@ -1,0 +1,59 @@
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Points the program's folders at the test output, where the build put Sample.dat, as
+''' StartupModule and MainForm.LoadDataFile do for the program's own folder.
+''' </summary>
+Friend Module Bank
+    Public ReadOnly Folder As String = Path.GetDirectoryName(GetType(Bank).Assembly.Location)
+    Private opened As Boolean
+
+    Public Sub Open()
+        If opened Then Return
+        opened = True
+        debugLog.isDebug = True
+        Config.AppFolder = Folder
+        Config.ImageFolder = Folder & "\Images"
+        Config.DataFile = Path.Combine(Folder, "Sample.dat")
+        LicenseManager.GroupHash = DataManager.DataHeader.GetConstantByName("GSPPCHASH").ConstValue
+        StateManager.PrepareState.PercentSuccess = 70
+        Options(TestMode.Learning, 1)
+    End Sub
+
+    ''' <summary>Fresh options as the wizard leaves them, with the lists the program wraps.</summary>
+    Public Function Options(ByVal mode As TestMode, ByVal ParamArray chapters() As Integer) As TestOption
+        Open()
+        Dim opt As New TestOption
+        opt.Mode = mode
+        opt.SelectChapters = chapters.Select(Function(c) DataManager.DataHeader.GetChapter(c)).ToList()
+        StateManager.PrepareState.TestOpt = opt
+        Config.FavoriteQuestions = New TriggerList(opt.FavoriteQuestionsList)
+        Config.SuppressedMessages = New TriggerList(opt.SuppressedMessagesList)
+        Return opt
+    End Function
+
+    ''' <summary>Loads the session as the wizard's last step does.</summary>
+    Public Function Load(ByVal mode As TestMode, ByVal ParamArray chapters() As Integer) As TestOption
+        Dim opt As TestOption = Options(mode, chapters)
+        StateManager.LoadTestData()
+        Return opt
+    End Function
+
+    ''' <summary>Raises a control's event the way a tap does, through its protected On... method.</summary>
+    Public Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
+        target.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, New Object() {e})
+    End Sub
+
+    Public Function Field(ByVal target As Object, ByVal name As String) As Object
+        Return target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(target)
+    End Function
+
+    Public Function LogText() As String
+        Dim log As String = Path.Combine(Folder, "log.txt")
+        Using reader As New StreamReader(New FileStream(log, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
+            Return reader.ReadToEnd()
+        End Using
+    End Function
+End Module
