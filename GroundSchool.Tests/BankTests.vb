@@ -101,6 +101,9 @@ Public Class BankTests
     Public Sub LoadTestData_QuizHoldsAtMostTotalQuestionsOfTheSelectedChapters()
         Bank.Load(TestMode.Learning, 1)
         Dim opt As TestOption = Bank.Options(TestMode.Quiz, 2)
+        opt.TotalQuestions = 10
+        StateManager.LoadTestData()
+        Assert.Equal({"c2q100", "c2q60", "c2q80"}, StateManager.TestState.QuestionList.Select(Function(q) q.QuestionText).OrderBy(Function(t) t).ToArray())
         opt.TotalQuestions = 2
         StateManager.LoadTestData()
         Dim list As List(Of Question) = StateManager.TestState.QuestionList
