@@ -1,0 +1,113 @@
+Imports System.Drawing
+Imports GroundSchool.UI
+
+Public Class FigureTests
+
+    Private Shared Function Current(ByVal form As TestForm) As Question
+        Return CType(Bank.Field(form, "curQuestion"), Question)
+    End Function
+
+    Private Shared Sub Press(ByVal button As Button, ByVal times As Integer)
+        For i As Integer = 1 To times
+            button.PerformClick()
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Figures_ShowTheQuestionsFiguresZoomFitAndDrag()
+        Bank.Load(TestMode.Learning, 1)
+        Dim test As New TestForm
+        test.Show()
+        Assert.Equal(20, Current(test).QuestionID)
+        Assert.True(test.b3_Image.Enabled)
+        ' The list TestForm.cmdFig_Click hands to the form.
+        Dim figures As List(Of CommonData.Image) = Current(test).Figs.Select(Function(id) PhotoHelper.GetImageFromList(id)).ToList()
+        Dim fig As New FigureForm(figures)
+        fig.Show()
+        Assert.Equal({"Station model"}, fig.cmbFig.Items.Cast(Of String)().ToArray())
+        Assert.Equal(New Size(160, 120), fig.picFig.Image.Size)
+        fig.b3_zoomOut.PerformClick()
+        Assert.Equal(New Size(144, 108), fig.picFig.Image.Size)
+        Press(fig.b3_zoomOut, 12)
+        Assert.Equal(New Size(16, 12), fig.picFig.Image.Size)
+        fig.b3_zoom100.PerformClick()
+        Assert.Equal(New Size(160, 120), fig.picFig.Image.Size)
+        Press(fig.b3_zoomIn, 12)
+        Assert.Equal(New Size(304, 228), fig.picFig.Image.Size)
+
+        Bank.Raise(fig.TransparentLabel1, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 100, 100, 0))
+        Bank.Raise(fig.TransparentLabel1, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 100, 100, 0))
+        Bank.Raise(fig.TransparentLabel1, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 70, 80, 0))
+        Assert.Equal(New Point(-30, -20), fig.panFig.AutoScrollPosition)
+
+        fig.b3_zoomFit.PerformClick()
+        Dim fit As Integer = Convert.ToInt32(Math.Min(fig.panFig.Width, fig.panFig.Height) / (160 / 100))
+        Assert.Equal(New Size(CInt(160 * fit / 100), CInt(120 * fit / 100)), fig.picFig.Image.Size)
+        fig.Hide()
+        test.Hide()
+    End Sub
+
+    <Fact>
+    Public Sub InlineImage_ShowsItsNameInTheTextAndTheImageAmongTheFigures()
+        Bank.Load(TestMode.Learning, 2)
+        StateManager.TestState.ImageList = Nothing
+        Dim test As New TestForm
+        test.Show()
+        Dim q As Question = Current(test)
+        Assert.Equal(60, q.QuestionID)
+        Assert.Equal("What does the symbol [Chart legend] (see in figures) mark on a chart?", q.QuestionText)
+        Assert.True(test.b3_Image.Enabled)
+        Assert.Equal("Chart legend", PhotoHelper.GetImageFromList(3).ImageName)
+        test.Hide()
+    End Sub
+
+    <Fact>
+    Public Sub Explanation_ShowsItsImagesInTheTextAndOnTheImageTab()
+        Bank.Load(TestMode.Learning, 1)
+        Dim test As New TestForm
+        test.Show()
+        test.b3_right.PerformClick()
+        Dim q As Question = Current(test)
+        Assert.Equal(40, q.QuestionID)
+        Assert.True(test.picTestMode.Enabled)
+        ' What TestForm.ShowExplain hands to the form.
+        Dim images As New List(Of CommonData.Image)
+        Dim html As String = PhotoHelper.RefreshExlaination(q, Config.ShowImgInHTMLExplainForm, images)
+        Assert.Equal("the air cools to its dew point. <img src=""file://" & Config.ImageFolder & "\2.jpg""/> shows the low clouds it makes.", html)
+
+        Dim explain As New ExplainForm(html, images)
+        explain.Show()
+        explain.mainTabControl.SelectedTab = explain.tpPic
+        Assert.Equal({"Cloud types"}, explain.cmbFig.Items.Cast(Of String)().ToArray())
+        Assert.Equal(New Size(120, 90), explain.picFig.Image.Size)
+        explain.cmdFigUpSize.PerformClick()
+        Assert.Equal(New Size(132, 99), explain.picFig.Image.Size)
+        explain.cmdFig100.PerformClick()
+        Assert.Equal(New Size(120, 90), explain.picFig.Image.Size)
+        explain.Hide()
+        test.Hide()
+    End Sub
+
+    <Fact>
+    Public Sub Help_ComesFromTheBankOrTheFallbackNotice()
+        Bank.Open()
+        Dim help As New frmHelp
+        help.Show()
+        help.b3_mainMenu.PerformClick()
+        Assert.Equal(DialogResult.OK, help.DialogResult)
+
+        Dim consts As List(Of DAL.TextConst) = DataManager.DataHeader.TextConsts
+        Dim helpText As DAL.TextConst = consts.Single(Function(c) c.ConstName = "GSPPCHELP")
+        Assert.Contains("<b>Start</b>", helpText.ConstValue)
+        debugLog.Clear()
+        Dim withText As New frmHelp
+        Assert.DoesNotContain("GSPPCHELP", Bank.LogText())
+        consts.Remove(helpText)
+        Try
+            Dim fallback As New frmHelp
+            Assert.Contains("GSPPCHELP", Bank.LogText())
+        Finally
+            consts.Add(helpText)
+        End Try
+    End Sub
+End Class
