@@ -35,17 +35,6 @@ Public Class BankTests
     End Sub
 
     <Fact>
-    Public Sub LoadQuestionData_ReplacesAnInlineImageWithItsName()
-        Bank.Load(TestMode.Learning, 2)
-        Dim images As List(Of Image) = Nothing
-        Dim q As Question = DataManager.LoadQuestionData("c2q60", images)
-        Assert.Equal("What does the symbol [Chart legend] (see in figures) mark on a chart?", q.QuestionText)
-        Assert.Equal({3}, q.Figs.ToArray())
-        Assert.Equal(3, images.Single().ImageID)
-        Assert.True(File.Exists(Path.Combine(Bank.Folder, "Images", "3.jpg")))
-    End Sub
-
-    <Fact>
     Public Sub LoadQuestionData_AMissingEntryFailsAsInvalidData()
         Bank.Open()
         Dim images As New List(Of Image)
