@@ -46,6 +46,16 @@ Friend Module Bank
         target.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, New Object() {e})
     End Sub
 
+    ''' <summary>Taps a control with the stylus: the button-down and button-up messages it gets.</summary>
+    Public Sub Tap(ByVal target As Control)
+        Dim wndProc As MethodInfo = GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic)
+        For Each msg As Integer In {&H201, &H202}
+            If target.IsDisposed Then Exit For
+            wndProc.Invoke(target, New Object() {Message.Create(target.Handle, msg, New IntPtr(1), New IntPtr((5 << 16) Or 5))})
+        Next
+        Application.DoEvents()
+    End Sub
+
     Public Function Field(ByVal target As Object, ByVal name As String) As Object
         Return target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(target)
     End Function

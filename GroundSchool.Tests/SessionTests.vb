@@ -89,11 +89,11 @@ Public Class SessionTests
         Assert.Equal("#1 of 5", form.tl_qNumber.Text)
         Dim first As Question = Current(form)
         Dim right As Integer = first.Answers.FindIndex(Function(a) a.IsCorrect)
-        Choices(form)(right).Checked = True
+        Bank.Tap(Choices(form)(right))
         Assert.Equal("#2 of 5", form.tl_qNumber.Text)
         Assert.Equal(first.Answers(right).AnswerID, StateManager.TestState.SelectAnswerList(0).AnswerID)
         Dim wrong As Integer = Current(form).Answers.FindIndex(Function(a) Not a.IsCorrect)
-        Choices(form)(wrong).Checked = True
+        Bank.Tap(Choices(form)(wrong))
         Assert.False(StateManager.TestState.SelectAnswerList(1).IsCorrect)
 
         form.b3_left.PerformClick()

@@ -226,7 +226,9 @@ Public Class TestForm
     Private Sub clearAnswers()
         For Each radioB As RadioButton In answersRB
             RemoveHandler radioB.CheckedChanged, AddressOf SelectAnswer
-            radioB.Dispose()
+            ' Disposed once the tap that checked it is handled: Mono checks a button when the tap
+            ' focuses it and still uses the button afterwards.
+            Me.BeginInvoke(New MethodInvoker(AddressOf radioB.Dispose))
         Next
         answersRB.Clear()
     End Sub
