@@ -60,8 +60,13 @@ Friend Module Bank
         Return target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(target)
     End Function
 
-    Public Function LogText() As String
-        Dim log As String = Path.Combine(Folder, "log.txt")
+    Public Function Current(ByVal form As UI.TestForm) As Question
+        Return CType(Field(form, "curQuestion"), Question)
+    End Function
+
+    ''' <summary>The program's log.txt in a folder, the test output by default, read while it is open.</summary>
+    Public Function LogText(Optional ByVal logFolder As String = Nothing) As String
+        Dim log As String = Path.Combine(If(logFolder, Folder), "log.txt")
         Using reader As New StreamReader(New FileStream(log, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
             Return reader.ReadToEnd()
         End Using

@@ -3,10 +3,6 @@ Imports GroundSchool.UI
 
 Public Class FigureTests
 
-    Private Shared Function Current(ByVal form As TestForm) As Question
-        Return CType(Bank.Field(form, "curQuestion"), Question)
-    End Function
-
     Private Shared Sub Press(ByVal button As Button, ByVal times As Integer)
         For i As Integer = 1 To times
             button.PerformClick()
@@ -18,10 +14,10 @@ Public Class FigureTests
         Bank.Load(TestMode.Learning, 1)
         Dim test As New TestForm
         test.Show()
-        Assert.Equal(20, Current(test).QuestionID)
+        Assert.Equal(20, Bank.Current(test).QuestionID)
         Assert.True(test.b3_Image.Enabled)
         ' The list TestForm.cmdFig_Click hands to the form.
-        Dim figures As List(Of CommonData.Image) = Current(test).Figs.Select(Function(id) PhotoHelper.GetImageFromList(id)).ToList()
+        Dim figures As List(Of CommonData.Image) = Bank.Current(test).Figs.Select(Function(id) PhotoHelper.GetImageFromList(id)).ToList()
         Dim fig As New FigureForm(figures)
         fig.Show()
         Assert.Equal({"Station model"}, fig.cmbFig.Items.Cast(Of String)().ToArray())
@@ -53,7 +49,7 @@ Public Class FigureTests
         StateManager.TestState.ImageList = Nothing
         Dim test As New TestForm
         test.Show()
-        Dim q As Question = Current(test)
+        Dim q As Question = Bank.Current(test)
         Assert.Equal(60, q.QuestionID)
         Assert.Equal("What does the symbol [Chart legend] (see in figures) mark on a chart?", q.QuestionText)
         Assert.True(test.b3_Image.Enabled)
@@ -67,7 +63,7 @@ Public Class FigureTests
         Dim test As New TestForm
         test.Show()
         test.b3_right.PerformClick()
-        Dim q As Question = Current(test)
+        Dim q As Question = Bank.Current(test)
         Assert.Equal(40, q.QuestionID)
         Assert.True(test.picTestMode.Enabled)
         ' What TestForm.ShowExplain hands to the form.

@@ -21,17 +21,12 @@ Public Class ProgramTests
         start.UseShellExecute = False
         start.RedirectStandardError = True
         start.WorkingDirectory = folder
-        Dim log As String = Path.Combine(folder, "log.txt")
         Dim text As String = ""
         Using program As Process = Process.Start(start)
             Dim deadline As DateTime = DateTime.Now.AddSeconds(60)
             While DateTime.Now < deadline AndAlso Not text.Contains(awaited)
                 Thread.Sleep(250)
-                If IO.File.Exists(log) Then
-                    Using reader As New StreamReader(New FileStream(log, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
-                        text = reader.ReadToEnd()
-                    End Using
-                End If
+                If IO.File.Exists(Path.Combine(folder, "log.txt")) Then text = Bank.LogText(folder)
             End While
             If Not program.HasExited Then program.Kill()
         End Using

@@ -4,10 +4,6 @@ Imports GroundSchool.UI
 
 Public Class SessionTests
 
-    Private Shared Function Current(ByVal form As TestForm) As Question
-        Return CType(Bank.Field(form, "curQuestion"), Question)
-    End Function
-
     Private Shared Function Choices(ByVal form As TestForm) As List(Of RadioButton)
         Return form.panAnswer.Controls.OfType(Of RadioButton)().ToList()
     End Function
@@ -66,7 +62,7 @@ Public Class SessionTests
         Dim form As New TestForm
         form.Show()
         Assert.Equal("#1 of 5", form.tl_qNumber.Text)
-        Assert.Equal(20, Current(form).QuestionID)
+        Assert.Equal(20, Bank.Current(form).QuestionID)
         Assert.False(form.b3_left.Enabled)
         Assert.False(form.b3_grade.Enabled)
         Assert.True(form.picTestMode.Enabled)
@@ -74,7 +70,7 @@ Public Class SessionTests
             form.b3_right.PerformClick()
         Next
         Assert.Equal("#5 of 5", form.tl_qNumber.Text)
-        Assert.Equal(100, Current(form).QuestionID)
+        Assert.Equal(100, Bank.Current(form).QuestionID)
         Assert.False(form.b3_right.Enabled)
         form.b3_left.PerformClick()
         Assert.Equal("#4 of 5", form.tl_qNumber.Text)
@@ -87,12 +83,12 @@ Public Class SessionTests
         Dim form As New TestForm
         form.Show()
         Assert.Equal("#1 of 5", form.tl_qNumber.Text)
-        Dim first As Question = Current(form)
+        Dim first As Question = Bank.Current(form)
         Dim right As Integer = first.Answers.FindIndex(Function(a) a.IsCorrect)
         Bank.Tap(Choices(form)(right))
         Assert.Equal("#2 of 5", form.tl_qNumber.Text)
         Assert.Equal(first.Answers(right).AnswerID, StateManager.TestState.SelectAnswerList(0).AnswerID)
-        Dim wrong As Integer = Current(form).Answers.FindIndex(Function(a) Not a.IsCorrect)
+        Dim wrong As Integer = Bank.Current(form).Answers.FindIndex(Function(a) Not a.IsCorrect)
         Bank.Tap(Choices(form)(wrong))
         Assert.False(StateManager.TestState.SelectAnswerList(1).IsCorrect)
 
@@ -126,7 +122,7 @@ Public Class SessionTests
             Dim orders As New HashSet(Of String)
             For i As Integer = 1 To 20
                 If i Mod 2 = 0 Then form.b3_right.PerformClick() Else form.b3_left.PerformClick()
-                Dim q As Question = Current(form)
+                Dim q As Question = Bank.Current(form)
                 orders.Add(String.Join(",", q.Answers.Select(Function(a) a.AnswerID - q.QuestionID * 10 + 200)))
                 Assert.Equal(q.Answers.Select(Function(a) a.AnswerText), Choices(form).Select(Function(rb) rb.Text))
             Next
