@@ -78,7 +78,7 @@ Public Class SessionTests
     End Sub
 
     <Fact>
-    Public Sub Study_RecordsAnswersAndShowsAnsweredQuestionsGraded()
+    Public Sub Study_RecordsAnswersShowsThemGradedAndReturnsFromTheResult()
         Bank.Load(TestMode.StudyAll, 1, 2).GradeImediately = True
         Dim form As New TestForm
         form.Show()
@@ -109,6 +109,28 @@ Public Class SessionTests
         StateManager.PrepareState.TestOpt.GradeImediately = False
         Dim ungraded As New QuestionListForm(False)
         Assert.Equal(Color.Blue, ungraded.lstQuestions.Items(1).BackColor)
+
+        ' The last answer opens the result as a modal dialog, which a timer closes as the user does.
+        Dim resultShown As Boolean = False
+        Dim closer As New Timer With {.Interval = 100}
+        AddHandler closer.Tick, Sub()
+                                    For Each result As ResultForm In Application.OpenForms.OfType(Of ResultForm)().ToList()
+                                        resultShown = True
+                                        result.Close()
+                                    Next
+                                End Sub
+        closer.Start()
+        form.b3_right.PerformClick()
+        form.b3_right.PerformClick()
+        For i As Integer = 1 To 3
+            Bank.Tap(Choices(form)(0))
+        Next
+        closer.Stop()
+        Assert.True(resultShown)
+        Assert.False(form.IsDisposed)
+        Assert.All(StateManager.TestState.SelectAnswerList, Sub(a) Assert.NotNull(a))
+        form.b3_left.PerformClick()
+        Assert.Equal("#4 of 5", form.tl_qNumber.Text)
         form.Hide()
     End Sub
 

@@ -165,10 +165,11 @@ Public Class TestForm
             ' Unhooks and disposes the old buttons before the screen is rebuilt or the result is
             ' shown.
             clearAnswers()
-            ' The test finishes automatically once every slot in SelectAnswerList holds an answer.
+            ' The test finishes automatically once every slot in SelectAnswerList holds an answer;
+            ' the result opens once the tap that chose the last answer is handled.
             If Me.AllQuestionAnswered Then
                 IsTestFinished = True
-                ShowResult()
+                Me.BeginInvoke(New MethodInvoker(AddressOf ShowResult))
             Else
                 ShowTest()
             End If
