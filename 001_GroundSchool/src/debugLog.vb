@@ -5,7 +5,7 @@ Imports OpenNETCF.WindowsCE
 
 Public Class debugLog
 	#Region "logging"
-	Public Shared isDebug As Boolean = True
+	Public Shared isDebug As Boolean = False
 	Private Shared log As EventLog
 	Private Shared timer As Stopwatch = Stopwatch.StartNew()
 
