@@ -9,6 +9,14 @@ Public Class FigureTests
         Next
     End Sub
 
+    ''' <summary>Handles what reaches the forms for half a second, as the program's message loop does.</summary>
+    Private Shared Sub Pump()
+        Dim watch As Stopwatch = Stopwatch.StartNew()
+        While watch.ElapsedMilliseconds < 500
+            Application.DoEvents()
+        End While
+    End Sub
+
     <Fact>
     Public Sub Figures_ShowTheQuestionsFiguresZoomFitAndDrag()
         Bank.Load(TestMode.Learning, 1)
@@ -31,14 +39,43 @@ Public Class FigureTests
         Press(fig.b3_zoomIn, 12)
         Assert.Equal(New Size(304, 228), fig.picFig.Image.Size)
 
+        ' A drag with the pointer over the overlay: under Mono each repaint of the overlay, which
+        ' hides and shows it, sends it another move, so the drag's moves must not repaint it.
+        Cursor.Position = fig.TransparentLabel1.PointToScreen(New Point(70, 80))
+        Pump()
+        Dim start As Point = fig.panFig.AutoScrollPosition
+        Dim repaints As Integer = 0
+        AddHandler fig.TransparentLabel1.VisibleChanged, Sub() If Not fig.TransparentLabel1.Visible Then repaints += 1
         Bank.Raise(fig.TransparentLabel1, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 100, 100, 0))
         Bank.Raise(fig.TransparentLabel1, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 100, 100, 0))
         Bank.Raise(fig.TransparentLabel1, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 70, 80, 0))
-        Assert.Equal(New Point(-30, -20), fig.panFig.AutoScrollPosition)
+        Assert.Equal(0, repaints)
+        Bank.Raise(fig.TransparentLabel1, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 70, 80, 0))
+        Pump()
+        Assert.InRange(repaints, 1, 2)
+        Assert.Equal(New Point(start.X - 30, start.Y - 20), fig.panFig.AutoScrollPosition)
 
         fig.b3_zoomFit.PerformClick()
         Dim fit As Integer = Convert.ToInt32(Math.Min(fig.panFig.Width, fig.panFig.Height) / (160 / 100))
         Assert.Equal(New Size(CInt(160 * fit / 100), CInt(120 * fit / 100)), fig.picFig.Image.Size)
+        ' From Fit the 10-step zoom-out stops above 0 %, with no error message.
+        Dim messages As Integer = 0
+        Dim closer As New Timer With {.Interval = 100}
+        AddHandler closer.Tick, Sub()
+                                    For Each message As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
+                                        messages += 1
+                                        message.Close()
+                                    Next
+                                End Sub
+        closer.Start()
+        Dim before As Size
+        Do
+            before = fig.picFig.Image.Size
+            fig.b3_zoomOut.PerformClick()
+        Loop Until fig.picFig.Image Is Nothing OrElse fig.picFig.Image.Size = before
+        closer.Stop()
+        Assert.Equal(0, messages)
+        Assert.True(fig.picFig.Image.Width > 0 AndAlso fig.picFig.Image.Height > 0)
         fig.Hide()
         test.Hide()
     End Sub

@@ -30,8 +30,9 @@ Public Class ExplainForm
       Return percent
     End Get
     Set(ByVal value As Integer)
-      ' Exactly 0 and 200 are refused, so stepping by 10 from 100 stays within 10 to 190 percent.
-      If (value = 0) Or (value = 200) Then Exit Property
+      ' 0 or less and exactly 200 are refused, so stepping by 10 from 100 stays within 10 to 190
+      ' percent, and stepping down from the percent Fit sets stays above 0.
+      If (value <= 0) Or (value = 200) Then Exit Property
       ' Reloads only when the value changes, or when a new figure was picked (undefPercent), since
       ' percent may already be 100 then.
       If percent <> value Then
@@ -272,12 +273,12 @@ Public Class ExplainForm
     oldPosition.X = e.X
     oldPosition.Y = e.Y
     panFig.AutoScrollPosition = New Point(newPosition.X, newPosition.Y)
-    TransparentLabel1.Refresh()
   End Sub
 
   Private Sub TransparentLabel1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TransparentLabel1.MouseDown
     startedMove = True
-    ' Off during a drag because MouseMove repaints itself; MouseUp turns it back on.
+    ' Off during a drag, and a move does not repaint the overlay: under Mono each repaint sends the
+    ' overlay another move. MouseUp turns it back on, and it repaints once the picture has scrolled.
     Timer1.Enabled = False
   End Sub
 #End Region

@@ -29,9 +29,9 @@ Public Class FigureForm
             Return percent
         End Get
         Set(ByVal value As Integer)
-            ' Zero and 200 are rejected, so the 10-step buttons stop at 10 and 190 when starting
-            ' from 100.
-            If value = 0 Or value = 200 Then Return
+            ' Zero or less and exactly 200 are rejected, so the 10-step buttons stop at 10 and 190
+            ' when starting from 100, and above 0 from the percent Fit sets.
+            If value <= 0 Or value = 200 Then Return
             ' undefPercent forces a reload when a new figure is picked while percent already
             ' equals the requested value.
             If percent <> value Or undefPercent Then
@@ -231,14 +231,15 @@ Public Class FigureForm
         oldPosition.Y = e.Y
         panFig.AutoScrollPosition = New Point(newPosition.X, newPosition.Y)
 
-        TransparentLabel1.Refresh()
         moveCount += 1
     End Sub
 
     Private Sub TransparentLabel1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TransparentLabel1.MouseDown
         startedMove = True
         moveCount = 0
-        ' The timer is off while dragging because each move already refreshes the overlay.
+        ' The timer is off while dragging, so a move does not repaint the overlay: under Mono each
+        ' repaint sends the overlay another move. MouseUp turns it back on, and it repaints the
+        ' overlay once the scroll position has changed.
         Timer1.Enabled = False
     End Sub
 
