@@ -56,6 +56,28 @@ Friend Module Bank
         Application.DoEvents()
     End Sub
 
+    ''' <summary>
+    ''' Runs a step that opens modal forms, closing each that picks chooses as the user does, from a
+    ''' timer started before the step; returns how many it closed.
+    ''' </summary>
+    Public Function ClosingEach(ByVal picks As Func(Of Form, Boolean), ByVal [step] As Action) As Integer
+        Dim closed As Integer = 0
+        Dim closer As New Timer With {.Interval = 100}
+        AddHandler closer.Tick, Sub()
+                                    For Each open As Form In Application.OpenForms.Cast(Of Form)().Where(picks).ToList()
+                                        closed += 1
+                                        open.Close()
+                                    Next
+                                End Sub
+        closer.Start()
+        Try
+            [step]()
+        Finally
+            closer.Stop()
+        End Try
+        Return closed
+    End Function
+
     Public Function Field(ByVal target As Object, ByVal name As String) As Object
         Return target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(target)
     End Function

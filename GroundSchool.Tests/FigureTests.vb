@@ -59,21 +59,14 @@ Public Class FigureTests
         Dim fit As Integer = Convert.ToInt32(Math.Min(fig.panFig.Width, fig.panFig.Height) / (160 / 100))
         Assert.Equal(New Size(CInt(160 * fit / 100), CInt(120 * fit / 100)), fig.picFig.Image.Size)
         ' From Fit the 10-step zoom-out stops above 0 %, with no error message.
-        Dim messages As Integer = 0
-        Dim closer As New Timer With {.Interval = 100}
-        AddHandler closer.Tick, Sub()
-                                    For Each message As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name.Contains("MessageBox")).ToList()
-                                        messages += 1
-                                        message.Close()
-                                    Next
-                                End Sub
-        closer.Start()
-        Dim before As Size
-        Do
-            before = fig.picFig.Image.Size
-            fig.b3_zoomOut.PerformClick()
-        Loop Until fig.picFig.Image Is Nothing OrElse fig.picFig.Image.Size = before
-        closer.Stop()
+        Dim messages As Integer = Bank.ClosingEach(Function(f) f.GetType().Name.Contains("MessageBox"),
+                                                   Sub()
+                                                       Dim before As Size
+                                                       Do
+                                                           before = fig.picFig.Image.Size
+                                                           fig.b3_zoomOut.PerformClick()
+                                                       Loop Until fig.picFig.Image Is Nothing OrElse fig.picFig.Image.Size = before
+                                                   End Sub)
         Assert.Equal(0, messages)
         Assert.True(fig.picFig.Image.Width > 0 AndAlso fig.picFig.Image.Height > 0)
         fig.Hide()

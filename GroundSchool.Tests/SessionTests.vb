@@ -111,22 +111,15 @@ Public Class SessionTests
         Assert.Equal(Color.Blue, ungraded.lstQuestions.Items(1).BackColor)
 
         ' The last answer opens the result as a modal dialog, which a timer closes as the user does.
-        Dim resultShown As Boolean = False
-        Dim closer As New Timer With {.Interval = 100}
-        AddHandler closer.Tick, Sub()
-                                    For Each result As ResultForm In Application.OpenForms.OfType(Of ResultForm)().ToList()
-                                        resultShown = True
-                                        result.Close()
-                                    Next
-                                End Sub
-        closer.Start()
         form.b3_right.PerformClick()
         form.b3_right.PerformClick()
-        For i As Integer = 1 To 3
-            Bank.Tap(Choices(form)(0))
-        Next
-        closer.Stop()
-        Assert.True(resultShown)
+        Dim results As Integer = Bank.ClosingEach(Function(f) TypeOf f Is ResultForm,
+                                                  Sub()
+                                                      For i As Integer = 1 To 3
+                                                          Bank.Tap(Choices(form)(0))
+                                                      Next
+                                                  End Sub)
+        Assert.Equal(1, results)
         Assert.False(form.IsDisposed)
         Assert.All(StateManager.TestState.SelectAnswerList, Sub(a) Assert.NotNull(a))
         form.b3_left.PerformClick()
