@@ -98,9 +98,10 @@ Public Class StateManager
         Dim tmpChapters As New List(Of String)
         Dim IsRegistered As Boolean = LicenseManager.Registered = LicenseManager.RegisteredMode.Registered
 
-        If Not StateManager.TestState.QuestionList Is Nothing Then StateManager.TestState.QuestionList.Clear()
         If StateManager.TestState.QuestionList Is Nothing Then
             StateManager.TestState.QuestionList = New List(Of Question)
+        Else
+            StateManager.TestState.QuestionList.Clear()
         End If
         Dim newQuestion As Question
 
