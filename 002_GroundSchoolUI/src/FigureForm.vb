@@ -237,9 +237,9 @@ Public Class FigureForm
     Private Sub TransparentLabel1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TransparentLabel1.MouseDown
         startedMove = True
         moveCount = 0
-        ' The timer is off while dragging, so a move does not repaint the overlay: under Mono each
-        ' repaint sends the overlay another move. MouseUp turns it back on, and it repaints the
-        ' overlay once the scroll position has changed.
+        ' A move does not repaint the overlay: under Mono each repaint sends it another move. The
+        ' timer is off while dragging; MouseUp turns it back on, and it repaints the overlay once the
+        ' scroll position has changed.
         Timer1.Enabled = False
     End Sub
 
