@@ -48,12 +48,23 @@ Public Class SessionTests
     End Sub
 
     <Fact>
-    Public Sub Options_AQuizLengthThatIsNotAWholeNumberFails()
+    Public Sub Options_AQuizLengthThatIsNotAWholeNumberKeepsTheWizardOnTheOptions()
         Bank.Options(TestMode.Learning, 1)
-        Dim options As New SelectTestOptionControl
+        Dim wizard As New PrepareTestForm
+        wizard.Show()
+        wizard.b3_right.PerformClick()
+        Dim options As SelectTestOptionControl = CType(WizardStep(wizard), SelectTestOptionControl)
         options.rdQuiz.Checked = True
         options.cbTotalQuestion.Text = "ten"
-        Assert.Throws(Of FormatException)(Function() options.Validate())
+        Dim messages As Integer = Bank.ClosingEach(Function(f) f.GetType().Name.Contains("MessageBox"), Sub() wizard.b3_right.PerformClick())
+        Assert.Equal(1, messages)
+        Assert.False(wizard.IsDisposed)
+        Assert.Same(options, WizardStep(wizard))
+        options.cbTotalQuestion.Text = "3"
+        wizard.b3_right.PerformClick()
+        Assert.Equal(3, StateManager.PrepareState.TestOpt.TotalQuestions)
+        Assert.IsType(Of UnregWarningControl)(WizardStep(wizard))
+        wizard.Hide()
     End Sub
 
     <Fact>

@@ -1,6 +1,6 @@
 Public Interface IPrepareUserControl
     ''' <summary>
-    ''' Validate the step before moving on; the implementation here either returns True or throws.
+    ''' Validate the step before moving on; False keeps the user on the step.
     ''' </summary>
     Function Validate() As Boolean
 End Interface

@@ -20,9 +20,13 @@ Public Class SelectTestOptionControl
         ElseIf rdQuiz.Checked Then
             StateManager.PrepareState.TestOpt.Mode = 3
             ' TotalQuestions is only written in quiz mode; other modes keep the earlier value.
-            ' Text that is not a whole number throws here, because nothing in this method catches
-            ' it.
-            StateManager.PrepareState.TestOpt.TotalQuestions = Integer.Parse(cbTotalQuestion.Text)
+            ' Text that is not a whole number keeps the user on this step.
+            Dim totalQuestions As Integer
+            If Not Integer.TryParse(cbTotalQuestion.Text, totalQuestions) Then
+                MessageBox.Show("Please enter the number of questions for the quiz.")
+                Return False
+            End If
+            StateManager.PrepareState.TestOpt.TotalQuestions = totalQuestions
         End If
         StateManager.PrepareState.TestOpt.IsShuffle = chkShuffle.Checked
         ' Always False, whatever chkWithoutFig shows.
