@@ -71,6 +71,13 @@ Public Class FigureTests
         Assert.True(fig.picFig.Image.Width > 0 AndAlso fig.picFig.Image.Height > 0)
         fig.Hide()
         test.Hide()
+
+        ' With no figure loaded, Fit leaves the form as it is.
+        Dim empty As New FigureForm(New List(Of CommonData.Image))
+        empty.Show()
+        empty.b3_zoomFit.PerformClick()
+        Assert.Null(empty.picFig.Image)
+        empty.Hide()
     End Sub
 
     <Fact>
@@ -112,6 +119,14 @@ Public Class FigureTests
         Assert.Equal(New Size(120, 90), explain.picFig.Image.Size)
         explain.Hide()
         test.Hide()
+
+        ' An explanation with no images: Fit on the image tab leaves it empty.
+        Dim plain As New ExplainForm("", New List(Of CommonData.Image))
+        plain.Show()
+        plain.mainTabControl.SelectedTab = plain.tpPic
+        plain.cmdFit.PerformClick()
+        Assert.Null(plain.picFig.Image)
+        plain.Hide()
     End Sub
 
     <Fact>

@@ -163,6 +163,7 @@ Public Class ExplainForm
       Try
         minSide = CommonFunctions.Min(panFig.Width, panFig.Height)
         ' Needs orgImg, which exists only once a figure has been loaded.
+        If orgImg Is Nothing Then Exit Sub
         maxSide = CommonFunctions.Max(orgImg.Width, orgImg.Height)
         ' Example: panel 240 x 199 gives 199, picture 800 x 600 gives 800, so 199 / 8 = 24.875,
         ' rounded to 25 percent.

@@ -169,12 +169,15 @@ Public Class FigureForm
 
     Private Sub cmdFit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles b3_zoomFit.Click
         Try
+            ' Nothing to fit until a figure has been loaded.
+            If orgImg Is Nothing Then Return
             Dim minValue As Integer = CInt(CommonFunctions.Min(panFig.Width, panFig.Height))
             Dim maxValue As Integer = CInt(CommonFunctions.Max(orgImg.Width, orgImg.Height))
             ' Fits the longer image side to the shorter panel side: a 240x195 panel and an 800x600
             ' image give 195 / 8 = 24 percent.
             Dim percent As Integer = Convert.ToInt32(minValue / (maxValue / 100))
             ResizePercent = percent
+            TransparentLabel1.Refresh()
             Return
         Catch ex As OutOfMemoryException
             debugLog.Add2Log(debugLog.GenerateExceptionInfo(ex), "Exception")
