@@ -115,6 +115,9 @@ Public Class DataManager
                     imgList.Add(img)
 
                     q.QuestionText = q.QuestionText.Replace(m.Value, "[" + img.ImageName + "] (see in figures)")
+                    If q.Figs Is Nothing Then
+                        q.Figs = New List(Of Integer)
+                    End If
                     q.Figs.Add(CInt(imglink))
                 End If
             Next
