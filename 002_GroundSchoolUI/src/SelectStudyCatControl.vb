@@ -81,6 +81,7 @@ Public Class SelectStudyCatControl
                 With Me.CreateGraphics
                     chkBox.Width = CInt(.MeasureString(chkBox.Text, chkBox.Font).Width) + intControlWidth
                     chkBox.Height = CInt(.MeasureString(chkBox.Text, chkBox.Font).Height) + 5
+                    .Dispose()
                 End With
 
                 chkBox.Left = 5

@@ -267,6 +267,7 @@ Public Class TestForm
             End If
             radioB.Width = CInt(g.MeasureString(radioB.Text, radioB.Font).Width) + widthPadding
             radioB.Height = CInt(g.MeasureString(radioB.Text, radioB.Font).Height) + 2
+            g.Dispose()
             radioB.Left = 5
             radioB.Top = topPos
             ' Buttons are stacked downward with a 2-pixel gap, and panAnswer scrolls when they
@@ -397,6 +398,7 @@ Public Class TestForm
                     Next
                     Dim fig As New FigureForm(imgList)
                     fig.ShowDialog()
+                    fig.Dispose()
                 End If
             End With
         Catch ex As OutOfMemoryException
@@ -526,6 +528,7 @@ Public Class TestForm
             Dim ExplanationText As String = PhotoHelper.RefreshExlaination(q, Config.ShowImgInHTMLExplainForm, imgList)
             Dim explainf As New ExplainForm(ExplanationText, imgList)
             explainf.ShowDialog()
+            explainf.Dispose()
         Catch ex As OutOfMemoryException
             debugLog.Add2Log(debugLog.GenerateExceptionInfo(ex), "Exception")
             MessageBox.Show("Error : You do not have enough free memory to complete the current operation. Please try again or perform a soft reset of your device to attempt to free up some memory.")

@@ -69,7 +69,7 @@ Public Class transparentLabel
                     intX = (Width - CInt(sizeF.Width)) \ 2
                     g.DrawString(Text, Font, sb, intX, 1)
             End Select
-            g.Dispose()
+            sb.Dispose()
         End If
     End Sub
 
