@@ -112,7 +112,7 @@ Public Class TestForm
                 picTestMode.Enabled = False
             Else
                 panDisabler.Visible = False
-                picTestMode.Enabled = True
+                picTestMode.Enabled = CanViewExplain()
             End If
         Catch ex As OutOfMemoryException
             debugLog.Add2Log(debugLog.GenerateExceptionInfo(ex), "Exception")
@@ -166,9 +166,11 @@ Public Class TestForm
             ' shown.
             clearAnswers()
             ' The test finishes automatically once every slot in SelectAnswerList holds an answer;
-            ' the result opens once the tap that chose the last answer is handled.
+            ' the screen is rebuilt, and the result opens once the tap that chose the last answer is
+            ' handled.
             If Me.AllQuestionAnswered Then
                 IsTestFinished = True
+                ShowTest()
                 Me.BeginInvoke(New MethodInvoker(AddressOf ShowResult))
             Else
                 ShowTest()
