@@ -59,9 +59,9 @@ Public Class DataManager
     Public Shared Sub saveImage(ByVal img As Image)
         Dim fn As String = Config.ImageFolder + "\" + img.ImageID.ToString + ".jpg"
         If Not System.IO.File.Exists(fn) Then
-            Using stream__1 = System.IO.File.OpenWrite(fn)
-                stream__1.Write(img.BinImage, 0, img.BinImage.Length)
-                stream__1.Close()
+            Using stream = System.IO.File.OpenWrite(fn)
+                stream.Write(img.BinImage, 0, img.BinImage.Length)
+                stream.Close()
             End Using
         End If
 
@@ -136,16 +136,15 @@ Public Class DataManager
                     For Each el As XmlElement In doc.GetElementsByTagName("BinImage")
                         imgBin = Convert.FromBase64CharArray(el.InnerXml.ToCharArray, 0, el.InnerXml.Length)
 
-                        Using st__1 = System.IO.File.OpenWrite(Config.ImageFolder + "\" + imgid.ToString() + ".jpg")
-                            st__1.Write(imgBin, 0, imgBin.Length)
-                            st__1.Close()
+                        Using stream = System.IO.File.OpenWrite(Config.ImageFolder + "\" + imgid.ToString() + ".jpg")
+                            stream.Write(imgBin, 0, imgBin.Length)
+                            stream.Close()
                         End Using
                         imgBin = Nothing
                         el.InnerXml = ""
                     Next
 
                     img = DeSerializeObject(doc, GetType(Image))
-                    img.BinImage = Nothing
                     img.BinImage = Nothing
                     imgList.Add(img)
                 Next

@@ -414,7 +414,6 @@ Public Class TestForm
                 For Each img As GroundSchool.CommonData.Image In imgList
                     If img Is Nothing = False AndAlso img.BinImage Is Nothing = False Then
                         img.BinImage = Nothing
-                        img.BinImage = Nothing
                     End If
                 Next
                 imgList.Clear()
