@@ -259,7 +259,7 @@ Public Class ExplainForm
     Timer1.Enabled = True
   End Sub
 
-  Private Sub Panel1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TransparentLabel1.MouseMove
+  Private Sub TransparentLabel1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TransparentLabel1.MouseMove
     ' The first move after MouseDown only records the touch point, so the picture does not jump.
     If startedMove Then
       oldPosition.X = e.X

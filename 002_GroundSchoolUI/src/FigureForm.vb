@@ -217,7 +217,7 @@ Public Class FigureForm
     ''' <summary>
     ''' TransparentLabel1 covers panFig, so it receives the drag.
     ''' </summary>
-    Private Sub Panel1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TransparentLabel1.MouseMove
+    Private Sub TransparentLabel1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TransparentLabel1.MouseMove
         ' The first move after a press only records the point, so the figure does not jump.
         If startedMove Then
             oldPosition.X = e.X
