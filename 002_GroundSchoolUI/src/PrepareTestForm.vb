@@ -100,8 +100,8 @@ Public Class PrepareTestForm
                 Dim totalNumOfQ As Integer = GetTotalSelectedQuestions()
 
                 ' The size warning appears only to a registered copy, for 100 or more questions across
-                ' more than one chapter, unless message 1 has been suppressed.
-                If Config.SuppressedMessages(1) = False AndAlso LicenseManager.Registered = LicenseManager.RegisteredMode.Registered AndAlso totalNumOfQ >= 100 AndAlso StateManager.PrepareState.TestOpt.SelectChapters.Count > 1 Then
+                ' more than one chapter, unless that warning has been suppressed.
+                If Config.SuppressedMessages(SuppressiblePopupMessages.TooMuchQuestions) = False AndAlso LicenseManager.Registered = LicenseManager.RegisteredMode.Registered AndAlso totalNumOfQ >= Config.MaxNumberWarning AndAlso StateManager.PrepareState.TestOpt.SelectChapters.Count > 1 Then
                     state = PrepareState.QuestionNumberWarning
                     LoadControl()
                     Return
@@ -115,7 +115,7 @@ Public Class PrepareTestForm
                     Else
                         ' Test data is loaded here except when no chapter is selected yet the
                         ' total reaches 100, which can happen in LastTest mode.
-                        If Config.SuppressedMessages(1) OrElse totalNumOfQ < 100 OrElse StateManager.PrepareState.TestOpt.SelectChapters.Count = 1 Then
+                        If Config.SuppressedMessages(SuppressiblePopupMessages.TooMuchQuestions) OrElse totalNumOfQ < Config.MaxNumberWarning OrElse StateManager.PrepareState.TestOpt.SelectChapters.Count = 1 Then
                             Cursor.Current = Cursors.WaitCursor
                             StateManager.LoadTestData()
                             ShowTest()
@@ -166,7 +166,7 @@ Public Class PrepareTestForm
     Private Sub cmdBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles b3_left.Click, picLeft.Click
         ' Going back from the unregistered warning skips the question-number step whenever that
         ' step could not have been shown.
-        If state = PrepareState.UnregWarn AndAlso (Config.SuppressedMessages(1) OrElse LicenseManager.Registered <> LicenseManager.RegisteredMode.Registered) Then
+        If state = PrepareState.UnregWarn AndAlso (Config.SuppressedMessages(SuppressiblePopupMessages.TooMuchQuestions) OrElse LicenseManager.Registered <> LicenseManager.RegisteredMode.Registered) Then
             state = PrepareState.SelectOpt
             LoadControl()
         Else

@@ -11,14 +11,14 @@ Public Class SelectTestOptionControl
         End If
 
         If rdLearning.Checked Then
-            ' Mode codes 0 to 3 must match the ones LoadOldConfig reads back.
-            StateManager.PrepareState.TestOpt.Mode = 0
+            ' Each button's mode must match the one LoadOldConfig reads back.
+            StateManager.PrepareState.TestOpt.Mode = TestMode.Learning
         ElseIf rdStudyAll.Checked Then
-            StateManager.PrepareState.TestOpt.Mode = 1
+            StateManager.PrepareState.TestOpt.Mode = TestMode.StudyAll
         ElseIf rdStudyCont.Checked Then
-            StateManager.PrepareState.TestOpt.Mode = 2
+            StateManager.PrepareState.TestOpt.Mode = TestMode.StudyCont
         ElseIf rdQuiz.Checked Then
-            StateManager.PrepareState.TestOpt.Mode = 3
+            StateManager.PrepareState.TestOpt.Mode = TestMode.Quiz
             ' TotalQuestions is only written in quiz mode; other modes keep the earlier value.
             ' Text that is not a whole number keeps the user on this step.
             Dim totalQuestions As Integer
@@ -50,13 +50,13 @@ Public Class SelectTestOptionControl
     Private Sub LoadOldConfig()
         Try
             If Not StateManager.PrepareState.TestOpt Is Nothing Then
-                If StateManager.PrepareState.TestOpt.Mode = 0 Then
+                If StateManager.PrepareState.TestOpt.Mode = TestMode.Learning Then
                     rdLearning.Checked = True
-                ElseIf StateManager.PrepareState.TestOpt.Mode = 1 Then
+                ElseIf StateManager.PrepareState.TestOpt.Mode = TestMode.StudyAll Then
                     rdStudyAll.Checked = True
-                ElseIf StateManager.PrepareState.TestOpt.Mode = 2 Then
+                ElseIf StateManager.PrepareState.TestOpt.Mode = TestMode.StudyCont Then
                     rdStudyCont.Checked = True
-                ElseIf StateManager.PrepareState.TestOpt.Mode = 3 Then
+                ElseIf StateManager.PrepareState.TestOpt.Mode = TestMode.Quiz Then
                     rdQuiz.Checked = True
                     Me.cbTotalQuestion.Text = StateManager.PrepareState.TestOpt.TotalQuestions.ToString()
                 End If
