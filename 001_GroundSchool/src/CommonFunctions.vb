@@ -124,7 +124,7 @@ Public Class CommonFunctions
 
     'Filter all alpha chars
     Public Function FilterNumeric(ByRef _txtObjectValue As String) As Single
-        Dim _ret As Single = CType(0, Single)
+        Dim _ret As Single = 0
 
         Try
             If Not IsDBNull(_txtObjectValue) Then

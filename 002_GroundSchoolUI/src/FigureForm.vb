@@ -57,7 +57,7 @@ Public Class FigureForm
             If cmbFig.SelectedIndex < 0 Then Return
             Dim i As Integer = cmbFig.SelectedIndex
 
-            Dim item As Image = CType(figures(i), Image)
+            Dim item As Image = figures(i)
 
             ' The full-size image is read from disk once per selection; later zooms rescale this
             ' cached copy.

@@ -89,7 +89,7 @@ Partial Public Class MainForm
 
     Public Shared Function AppVersionString() As String
         Dim Ver As Version = System.Reflection.Assembly.GetExecutingAssembly.GetName.Version
-        Return CStr(Ver.ToString())
+        Return Ver.ToString()
     End Function
 
     Public Function LoadDataFile(ByVal filePath As String) As Boolean

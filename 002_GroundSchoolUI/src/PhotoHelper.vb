@@ -8,7 +8,7 @@ Public Class PhotoHelper
     Public Shared Function ScaleImage(ByRef img As Image, ByVal percent As Integer) As Image
         Dim gr As Graphics = Nothing
 
-        Dim fctr As Double = percent * 1.0 / 100
+        Dim fctr As Double = percent / 100
         Try
             Dim newWidth As Integer
             Dim newHeight As Integer

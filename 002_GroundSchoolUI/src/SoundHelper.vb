@@ -7,7 +7,7 @@ Public Class SoundHelper
 
         ' Asynchronous, so answer feedback does not block the UI, and a new sound cuts off one
         ' still playing. The return value is ignored, so a missing file raises no error.
-        WCE_PlaySound(wavFile, IntPtr.Zero, Fix(SoundHelper.Flags.SND_FILENAME Or SoundHelper.Flags.SND_ASYNC))
+        WCE_PlaySound(wavFile, IntPtr.Zero, SoundHelper.Flags.SND_FILENAME Or SoundHelper.Flags.SND_ASYNC)
 
     End Sub
 

@@ -99,7 +99,7 @@ Public Class TestForm
             If StateManager.PrepareState.TestOpt.Mode = TestMode.Learning Then
                 ShowTest4Learning()
                 panDisabler.BackColor = Color.FromArgb(127, 196, 255)
-                panDisabler.Top = Convert.ToInt32(CDbl(273) * StartupModule.screenResolutionRatio2qVga)
+                panDisabler.Top = Convert.ToInt32(273 * StartupModule.screenResolutionRatio2qVga)
             Else
                 ShowTest4StudyAndQuiz()
             End If
@@ -246,8 +246,8 @@ Public Class TestForm
         Dim c As Integer = 0
         ' Offsets are scaled from the base resolution. For example, ratio 2 gives a top of 16 and
         ' width padding of 60.
-        Dim topPos As Integer = Convert.ToInt32(StartupModule.screenResolutionRatio2qVga * CDbl(8))
-        Dim widthPadding As Integer = Convert.ToInt32(StartupModule.screenResolutionRatio2qVga * CDbl(30))
+        Dim topPos As Integer = Convert.ToInt32(StartupModule.screenResolutionRatio2qVga * 8)
+        Dim widthPadding As Integer = Convert.ToInt32(StartupModule.screenResolutionRatio2qVga * 30)
         While c < q.Answers.Count
             Dim radioB As New System.Windows.Forms.RadioButton()
             radioB.Name = q.Answers(c).AnswerID.ToString
@@ -310,7 +310,7 @@ Public Class TestForm
             picTestMode.Enabled = True
             ' The base position is scaled by the screen ratio. For example, ratio 1 gives 273 and
             ' ratio 2 gives 546. The unanswered state uses 274, one unit lower.
-            panDisabler.Top = Convert.ToInt32(CDbl(273) * StartupModule.screenResolutionRatio2qVga)
+            panDisabler.Top = Convert.ToInt32(273 * StartupModule.screenResolutionRatio2qVga)
         Else
             If StateManager.PrepareState.TestOpt.Mode = TestMode.StudyAll OrElse StateManager.PrepareState.TestOpt.Mode = TestMode.StudyCont Then
                 picTestMode.Image = imgListAnswerMode.Images(2)
@@ -319,7 +319,7 @@ Public Class TestForm
             End If
             picTestMode.Enabled = False
             panDisabler.BackColor = Color.FromArgb(127, 196, 255)
-            panDisabler.Top = Convert.ToInt32(CDbl(274) * StartupModule.screenResolutionRatio2qVga)
+            panDisabler.Top = Convert.ToInt32(274 * StartupModule.screenResolutionRatio2qVga)
         End If
     End Sub
 
