@@ -68,7 +68,6 @@ Public Class DataManager
     End Sub
 
     Public Shared Function LoadQuestionData(ByVal fileName As String, ByRef imgList As List(Of Image)) As Question
-        Dim errInData As Boolean = False
         Try
             Dim doc As XmlDocument = LoadData(fileName)
             Dim q As Question = DeSerializeObject(doc, GetType(Question))
@@ -150,8 +149,6 @@ Public Class DataManager
                 Next
             Catch ex As Exception
                 debugLog.Add2Log(debugLog.GenerateExceptionInfo(ex), "Exception")
-                errInData = True
-
             End Try
 
             Return q
@@ -168,10 +165,6 @@ Public Class DataManager
     Public Shared Sub LoadTestData(ByVal qNameList As List(Of String), ByVal loadFig As Boolean, ByRef qList As List(Of Question), ByRef imgList As List(Of Image))
         Try
             Dim doc As XmlDocument
-
-            'copy of qname list
-            Dim qLeft As New List(Of String)
-            qLeft.AddRange(qNameList)
 
             qList = New List(Of Question)
 

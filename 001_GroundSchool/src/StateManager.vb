@@ -39,8 +39,6 @@ Public Class StateManager
     End Sub
 
     Private Shared Sub LoadTestData4Learning()
-        Dim tmpChapters As New List(Of String)
-
         ' Unregistered users only get question IDs that are multiples of 20, for example 0, 20 and
         ' 40.
         Dim IsRegistered As Boolean = LicenseManager.Registered = LicenseManager.RegisteredMode.Registered
@@ -95,7 +93,6 @@ Public Class StateManager
     Private Shared Sub LoadTestData4Quiz()
         Dim rand As New Random
         Dim totalCount As Integer
-        Dim tmpChapters As New List(Of String)
         Dim IsRegistered As Boolean = LicenseManager.Registered = LicenseManager.RegisteredMode.Registered
 
         If StateManager.TestState.QuestionList Is Nothing Then

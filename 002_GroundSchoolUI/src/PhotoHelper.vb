@@ -40,18 +40,12 @@ Public Class PhotoHelper
         Dim gr As Graphics = Nothing
 
         Try
-            Dim newWidth As Integer
-            Dim newHeight As Integer
             Dim origWidth As Integer = img.Width
             Dim origHeight As Integer = img.Height
 
-            newWidth = width
-            newHeight = height
-
-
-            Dim imgPhoto As Bitmap = New Bitmap(newWidth, newHeight)
+            Dim imgPhoto As Bitmap = New Bitmap(width, height)
             gr = Graphics.FromImage(imgPhoto)
-            gr.DrawImage(img, New Rectangle(0, 0, newWidth, newHeight), New Rectangle(0, 0, origWidth, origHeight), GraphicsUnit.Pixel)
+            gr.DrawImage(img, New Rectangle(0, 0, width, height), New Rectangle(0, 0, origWidth, origHeight), GraphicsUnit.Pixel)
 
             Return imgPhoto
         Catch ex As Exception

@@ -53,8 +53,7 @@ Public Class QuestionListForm
                 lstQuestions.Items.Add(listObj)
             Next
         Catch ex As System.OutOfMemoryException
-            Dim st As String = debugLog.GenerateExceptionInfo(ex)
-            debugLog.Add2Log(st, "Exception")
+            debugLog.Add2Log(debugLog.GenerateExceptionInfo(ex), "Exception")
             MessageBox.Show("Error : You do not have enough free memory to complete the current operation. Please try again or perform a soft reset of your device to attempt to free up some memory.")
         Catch ex As Exception
             debugLog.Add2Log(debugLog.GenerateExceptionInfo(ex), "Exception")
@@ -70,8 +69,7 @@ Public Class QuestionListForm
             ' question's position even though its label starts at 1.
             RaiseEvent SelectItemHandler(lstQuestions.SelectedIndices(0))
         Catch ex As System.OutOfMemoryException
-            Dim st As String = debugLog.GenerateExceptionInfo(ex)
-            debugLog.Add2Log(st, "Exception")
+            debugLog.Add2Log(debugLog.GenerateExceptionInfo(ex), "Exception")
             MessageBox.Show("Error : You do not have enough free memory to complete the current operation. Please try again or perform a soft reset of your device to attempt to free up some memory.")
         Catch ex As Exception
             debugLog.Add2Log(debugLog.GenerateExceptionInfo(ex), "Exception")
